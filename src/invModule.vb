@@ -1536,7 +1536,7 @@ Module invModule
         ' Str() puts a leading space before a positive number, so Mid(...,2,4) takes the four year
         ' digits. Right("0" & ..., 2) zero-pads the month and day to two digits.
         todayDate0 = Right("0" & LTrim(Str(Month(Now))), 2) & "-" & Mid(Str(Year(Now)), 2, 4)
-        dateday0 = Right("0" & LTrim(Str(Day(Now))), 2)
+        dateday0 = Right("0" & LTrim(Str(DateAndTime.Day(Now))), 2)
         datemonth0 = Right("0" & LTrim(Str(Month(Now))), 2)
         datedash0 = "-"
         dateyear0 = Mid(Str(Year(Now)), 2, 4)
@@ -1737,7 +1737,7 @@ Module invModule
         End If
         ' The comparison is case-sensitive, so the port name must start with upper-case "COM".
         If Mid$(Portnum, 1, 3) <> "COM" Or Val(BaudRate) = 0 Then
-            MsgBox("No Phone Dialing Setups found" & Chr$(13) & "Check Setups in Phone Book", vbCritical)
+            MsgBox("No Phone Dialing Setups found" & Chr(13) & "Check Setups in Phone Book", vbCritical)
             Exit Sub
         End If
 
@@ -1752,7 +1752,7 @@ Module invModule
         Port.WriteLine("AT&C1&D2Dt " & number & ";" & vbCr & vbLf)
         ' The message box blocks until OK is clicked, and only then is the hang-up sent. The call
         ' lasts as long as the box stays open.
-        MsgBox("Dialing " & number & " Please Pick Up Hand set and click Ok" & Chr$(13) & "OR Press OK to Hang Up", MsgBoxStyle.Information)
+        MsgBox("Dialing " & number & " Please Pick Up Hand set and click Ok" & Chr(13) & "OR Press OK to Hang Up", MsgBoxStyle.Information)
         Port.WriteLine("ATH" & vbCr & vbLf)
 ' Errors after the port is created jump here so the port is closed. The early Exit Sub paths
 ' return before any port exists.

@@ -988,7 +988,7 @@ loaderror:
 
     ' Loads the file listed in openname into the category, user, deposit or bank array.
     Public Sub LOADFile(ByVal openname As String, ByRef endi As Integer, ByVal typ As Integer, ByVal ln As Integer)
-        Dim currec0 As Utilfil, currec1 As catarray, currec2 As sav, currec3 As User
+        Dim currec0 As Utilfil, currec1 As catarray, currec2 As SAVESTRUCT, currec3 As User
         Dim currec6 As depositnumfile, currec7 As syncfil, currec8 As bank
         Dim plen As Integer, counter As Integer
         On Error GoTo loaderror
