@@ -431,7 +431,7 @@ Public Class mainForm
         ProgressBar.Refresh()
         Application.DoEvents()
 
-        findInvToSync(Trim(Syncfile0.Syncpath0) & "0invtop.iv1", 0, 1, 203)
+        findInvToSync(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", 0, 1, 203)
 
         ProgressBar.Value = 30
         ProgressBar.Refresh()
@@ -443,7 +443,7 @@ Public Class mainForm
         For I = 1 To tagListTop
             savetoInvoicing(taglist(I))
             pdaInvBot2Clear()
-            saveNoPath(Trim(Syncfile0.Syncpath0) & "0INVBOT2.IV1", 0, Val(pdaINVBOT0.page20), 5, 7140)
+            If Val(pdaINVBOT0.page20) > 0 Then saveNoPath(Trim(Syncfile0.Syncpath0) & "0INVBOT2.IV1", 0, Val(pdaINVBOT0.page20), 5, 7140)
             pdaTopClear()
             saveNoPath(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", 0, taglist(I), 3, 203)
             pdaBotClear()
@@ -471,7 +471,7 @@ Public Class mainForm
             ' supplies the PDA slot in CNT.
             IvTopRec0.pda0 = "Sent"
             saveone(Pre & "invtop.iv4", 0, taglist(I), 20, IvTopLn)
-            GetSaveLoc(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", CNT, 2, 203)
+            GetSaveLoc(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", CNT, 1, 203)
 
             pdaTopClear()
             pdaBotClear()
@@ -676,8 +676,8 @@ Public Class mainForm
         pdaINVBOT0.totlab0 = IvTopRec0.LabourTot0
         pdaINVBOT0.totmark0 = IvTopRec0.ProfitXTaxTot0
         pdaINVBOT0.rate0 = IvTopRec0.rate0
-        ' Val of this field picks the 0INVBOT2 slot that is cleared when the record comes back, so
-        ' it starts at zero here.
+        ' Val of this field picks the 0INVBOT2 slot that is cleared when the record comes back, and
+        ' zero means it has none.
         pdaINVBOT0.page20 = " 0"
 
         For I = 0 To 19

@@ -474,7 +474,7 @@ saveerror:
 
         ' The sales record is already written and closed before the part file is opened. An error
         ' from here on leaves the sales totals changed and the stock not.
-        SalesToFile = Trim(invLinedata0.FileName0) & ".Pbf"
+        SalesToFile = Trim(invLinedata0.FileName0) & ".pbf"
         ' The part file record length is fixed at 416 here.
         FileOpen(1, NetPath & SalesToFile, OpenMode.Random, OpenAccess.Default, OpenShare.LockReadWrite, 416)
         FileGet(1, currec0, Val(invLinedata0.recordNum0))
@@ -502,7 +502,7 @@ saveerror:
             End If
         End If
         ' saves the stuck information to the part file.
-        FilePut(1, currec0, Val(invLinedata0.recordNum0))
+        FilePut(1, currec0, CInt(Val(invLinedata0.recordNum0)))
         FileClose(1)
         Exit Sub
 ' One handler serves both files, and file number 1 is closed whichever was open.
@@ -671,7 +671,7 @@ loadError:
 
     ''' <summary>
     ''' Moves PDA invoices from oldact to act. Records whose chars 6-10 match are collected into
-    ''' Due(1..cnt), then each one's top record in the sync folder's 0invtop.iv1 (203-character
+    ''' Due(1..cnt), then each one's top record in the sync folder's 0INVTOP.IV1 (203-character
     ''' records) is rewritten. endi is 0 when the file is missing or empty.
     ''' </summary>
     Public Sub checkActNumInv(ByVal openname As String, ByRef endi As Integer, ByVal act As Integer, ByVal oldact As Integer, ByVal ln As Integer)
@@ -709,9 +709,9 @@ loadError:
         BizzFile.Close()
         For lenindex = 1 To cnt
             ' Sets the new account number on the invoices that need to be synced to the Pda.
-            loadNoPath(Trim(Syncfile0.Syncpath0) & "0invtop.iv1", 0, Due(lenindex), 3, 203)
+            loadNoPath(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", 0, Due(lenindex), 3, 203)
             pdaTOPREC0.act0 = act.ToString
-            saveNoPath(Trim(Syncfile0.Syncpath0) & "0invtop.iv1", 0, Due(lenindex), 3, 203)
+            saveNoPath(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", 0, Due(lenindex), 3, 203)
         Next
         Exit Sub
 loadError:
@@ -1337,7 +1337,7 @@ loaderror:
                     ' When the customer lands at a different number than on the PDA, the PDA's
                     ' invoices are moved to the new number.
                     If custrecnum <> lenindex Then
-                        checkActNumInv(Trim(Syncfile0.Syncpath0) & "0invtop.iv1", 0, custrecnum, lenindex, 203)
+                        checkActNumInv(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", 0, custrecnum, lenindex, 203)
                     End If
                 End If
             End If

@@ -55,9 +55,9 @@ Friend NotInheritable Class ProgramRun
         Return Path.Combine(Folder, name)
     End Function
 
-    ''' <summary>Record n (from 1) of a file of fixed-width records.</summary>
+    ''' <summary>Record n (from 1) of a file of fixed-width records; a short last one is padded.</summary>
     Public Function Record(name As String, length As Integer, n As Integer) As String
-        Return File.ReadAllText(Item(name)).Substring((n - 1) * length, length)
+        Return File.ReadAllText(Item(name)).PadRight(n * length).Substring((n - 1) * length, length)
     End Function
 
     ''' <summary>Writes text over a record's characters from start (from 1).</summary>
