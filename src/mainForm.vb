@@ -277,9 +277,9 @@ Public Class mainForm
 
         Dim path1 As String = OpenFileDialog1.FileName
         If Trim(path1) <> "" Then
-            ' Only the folder is kept, with its trailing backslash, because the sync path is
+            ' Only the folder is kept, with its trailing separator, because the sync path is
             ' joined straight onto file names such as "PDA-Data.dat".
-            path1 = path1.Substring(0, path1.LastIndexOf("\") + 1)
+            path1 = path1.Substring(0, path1.LastIndexOf(Path.DirectorySeparatorChar) + 1)
             pathBox.Text = Trim(path1)
             ' The dialog can change the current folder. Relative names such as "posnot.wav" depend
             ' on it, so it is restored on both paths.
@@ -300,7 +300,7 @@ Public Class mainForm
         Dim path1 As String = OpenFileDialog1.FileName
         If Trim(path1) <> "" Then
             ' Only the bare file name is kept; ".pbf" and ".pb2" are added back at sync time.
-            path1 = path1.Substring(path1.LastIndexOf("\") + 1)
+            path1 = path1.Substring(path1.LastIndexOf(Path.DirectorySeparatorChar) + 1)
             path1 = path1.Substring(0, path1.LastIndexOf("."))
             stockBox.Text = Trim(path1)
             ChDir(curentdir)
@@ -499,11 +499,11 @@ Public Class mainForm
         Application.DoEvents()
         If PictureCheck.Checked = True Then
             On Error Resume Next
-            ' Syncpath0 ends in a backslash, so the first cut drops it and the second keeps the
+            ' Syncpath0 ends in a path separator, so the first cut drops it and the second keeps the
             ' parent folder. "E:\Data\Sync\" gives "E:\Data\", and pictures land in
             ' "E:\Data\Pictures", overwriting existing files.
-            Dim sourcepath As String = Syncfile0.Syncpath0.Substring(0, Syncfile0.Syncpath0.LastIndexOf("\"))
-            sourcepath = sourcepath.Substring(0, sourcepath.LastIndexOf("\") + 1)
+            Dim sourcepath As String = Syncfile0.Syncpath0.Substring(0, Syncfile0.Syncpath0.LastIndexOf(Path.DirectorySeparatorChar))
+            sourcepath = sourcepath.Substring(0, sourcepath.LastIndexOf(Path.DirectorySeparatorChar) + 1)
             My.Computer.FileSystem.CopyDirectory(NetPath & "Pictures", sourcepath & "Pictures", True)
         End If
         ProgressBar.Value = 100

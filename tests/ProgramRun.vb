@@ -17,6 +17,8 @@ Friend NotInheritable Class ProgramRun
     Public Reply As DialogResult = DialogResult.Yes
     ''' <summary>What is typed into an input box.</summary>
     Public InputAnswer As String = ""
+    ''' <summary>The file picked in a file dialog.</summary>
+    Public PickFile As String = ""
     Private WithEvents Answerer As New Timer With {.Interval = 20}
 
     Public Sub New()
@@ -36,10 +38,15 @@ Friend NotInheritable Class ProgramRun
         Answerer.Start()
     End Sub
 
-    ''' <summary>Opens a new main window, which runs the program's start.</summary>
+    ''' <summary>Opens a new main window, which runs the program's start on the state a new process has.</summary>
     Public Function Start() As mainForm
         Close()
-        tagCompany = 0
+        For Each part In {GetType(invModule), GetType(rwmod)}
+            For Each value In part.GetFields(BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static).Where(Function(f) Not f.IsLiteral)
+                value.SetValue(Nothing, Nothing)
+            Next
+            part.TypeInitializer?.Invoke(Nothing, Nothing)
+        Next
         Dim form As mainForm = Global.pdaSync.My.MyProject.Forms.mainForm
         form.Show()
         Application.DoEvents()
@@ -66,14 +73,25 @@ Friend NotInheritable Class ProgramRun
         File.WriteAllText(Item(name), data.Remove((n - 1) * length + start - 1, text.Length).Insert((n - 1) * length + start - 1, text))
     End Sub
 
+    ''' <summary>A field of a record, from character start (from 1), trimmed.</summary>
+    Public Shared Function Field(record As String, start As Integer, length As Integer) As String
+        Return record.Substring(start - 1, length).Trim()
+    End Function
+
     Private Shared Function Hidden(target As Object, name As String) As Object
         Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target)
     End Function
 
     Private Sub Answer(sender As Object, e As EventArgs) Handles Answerer.Tick
         For Each box As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-            If Not box.Visible OrElse box.DialogResult <> DialogResult.None Then Continue For
-            If box.GetType().Name = "MessageBoxForm" Then
+            If Not box.Visible Then Continue For
+            If box.GetType().Name = "DialogForm" Then
+                Dim parts = Descendants(box)
+                parts.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = PickFile
+                parts.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+            ElseIf box.DialogResult <> DialogResult.None Then
+                Continue For
+            ElseIf box.GetType().Name = "MessageBoxForm" Then
                 Texts.Add(CStr(Hidden(box, "msgbox_text")))
                 Select Case CType(Hidden(box, "msgbox_buttons"), MessageBoxButtons)
                     Case MessageBoxButtons.YesNo, MessageBoxButtons.YesNoCancel
@@ -90,6 +108,10 @@ Friend NotInheritable Class ProgramRun
             End If
         Next
     End Sub
+
+    Private Shared Function Descendants(parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Descendants(c)))
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Answerer.Stop()

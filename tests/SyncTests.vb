@@ -2,10 +2,6 @@ Imports pdaSync
 
 Public Class SyncTests
 
-    Private Shared Function Field(record As String, start As Integer, length As Integer) As String
-        Return record.Substring(start - 1, length).Trim()
-    End Function
-
     Private Shared Function Sync(run As ProgramRun, user As Integer) As mainForm
         Dim form = run.Start()
         form.userCombo.SelectedIndex = user - 1
@@ -24,41 +20,41 @@ Public Class SyncTests
 
             ' Customers: the change is kept, and the new one lands after Brown Motors with its invoice.
             Dim smith = run.Record("company/ANamedata.bw1", 464, 2)
-            Assert.Equal("12 New Street", Field(smith, 91, 40))
-            Assert.Equal("138", Field(smith, 246, 14))
-            Assert.Equal("Brown Motors", Field(run.Record("company/ANamedata.bw1", 464, 4), 6, 40))
+            Assert.Equal("12 New Street", ProgramRun.Field(smith, 91, 40))
+            Assert.Equal("138", ProgramRun.Field(smith, 246, 14))
+            Assert.Equal("Brown Motors", ProgramRun.Field(run.Record("company/ANamedata.bw1", 464, 4), 6, 40))
             Dim green = run.Record("company/ANamedata.bw1", 464, 5)
-            Assert.Equal("Green Gardens", Field(green, 6, 40))
-            Assert.Equal("A5", Field(green, 260, 6))
-            Assert.Equal("Green Gardens", Field(run.Record("card/PDA/Actnam.ab1", 416, 5), 6, 40))
+            Assert.Equal("Green Gardens", ProgramRun.Field(green, 6, 40))
+            Assert.Equal("A5", ProgramRun.Field(green, 260, 6))
+            Assert.Equal("Green Gardens", ProgramRun.Field(run.Record("card/PDA/Actnam.ab1", 416, 5), 6, 40))
 
             ' The handheld's paid invoice is A5, for customer 5, with its line.
             Dim a5 = run.Record("company/Ainvtop.iv4", 512, 5)
-            Assert.Equal({"P", "5", "Done"}, {Field(a5, 7, 1), Field(a5, 16, 5), Field(a5, 500, 5)})
-            Assert.Equal("WIDGET", Field(run.Record("company/Ainvbot.iv4", 2560, 5), 20, 15))
+            Assert.Equal({"P", "5", "Done"}, {ProgramRun.Field(a5, 7, 1), ProgramRun.Field(a5, 16, 5), ProgramRun.Field(a5, 500, 5)})
+            Assert.Equal("WIDGET", ProgramRun.Field(run.Record("company/Ainvbot.iv4", 2560, 5), 20, 15))
             ' A4 comes back to its number with the new lines; A6 holds both pages.
             Dim a4 = run.Record("company/Ainvbot.iv4", 2560, 4)
-            Assert.Equal({"5", "BOLT", "1", "PIPE"}, {Field(a4, 14, 6), Field(a4, 20, 15), Field(a4, 142, 6), Field(a4, 148, 15)})
+            Assert.Equal({"5", "BOLT", "1", "PIPE"}, {ProgramRun.Field(a4, 14, 6), ProgramRun.Field(a4, 20, 15), ProgramRun.Field(a4, 142, 6), ProgramRun.Field(a4, 148, 15)})
             Dim a6 = run.Record("company/Ainvtop.iv4", 512, 6)
-            Assert.Equal({"21", "2"}, {Field(a6, 9, 2), Field(a6, 11, 5)})
-            Assert.Equal("PIPE", Field(run.Record("company/Ainvbot2.iv4", 7680, 2), 20, 15))
+            Assert.Equal({"21", "2"}, {ProgramRun.Field(a6, 9, 2), ProgramRun.Field(a6, 11, 5)})
+            Assert.Equal("PIPE", ProgramRun.Field(run.Record("company/Ainvbot2.iv4", 7680, 2), 20, 15))
 
             ' Stock: widget 50 - 1; bolt 100 + 4 (A4's old line) - 5 - 20; pipe 20 - 1 - 1.
-            Assert.Equal({"49", "79", "18"}, Enumerable.Range(1, 3).Select(Function(n) Field(run.Record("company/STOCK.pbf", 416, n), 281, 8)))
+            Assert.Equal({"49", "79", "18"}, Enumerable.Range(1, 3).Select(Function(n) ProgramRun.Field(run.Record("company/STOCK.pbf", 416, n), 281, 8)))
             Dim sales = File.ReadAllText(Directory.GetFiles(run.Item("company"), "STOCK*.Pbs").Single())
-            Assert.Equal({"1", "21", "2"}, Enumerable.Range(0, 3).Select(Function(n) Field(sales, n * 624 + 37, 12)))
+            Assert.Equal({"1", "21", "2"}, Enumerable.Range(0, 3).Select(Function(n) ProgramRun.Field(sales, n * 624 + 37, 12)))
             Dim ledger = File.ReadAllText(run.Item("company/" & Format(Now, "MM-yyyy") & ".LG6"))
             Assert.Equal({"A5 00000022.00", "A4 00000020.00", "A6 00000038.50"},
-                         Enumerable.Range(0, ledger.Length \ 272).Select(Function(n) Field(ledger, n * 272 + 77, 12) & " " & Field(ledger, n * 272 + 102, 12)))
+                         Enumerable.Range(0, ledger.Length \ 272).Select(Function(n) ProgramRun.Field(ledger, n * 272 + 77, 12) & " " & ProgramRun.Field(ledger, n * 272 + 102, 12)))
 
             ' A1 and A2 go to the freed card slots 1 and 2 and are marked Sent; A3 is paid and stays.
-            Assert.Equal({"Sent", "Sent", "Sync"}, Enumerable.Range(1, 3).Select(Function(n) Field(run.Record("company/Ainvtop.iv4", 512, n), 500, 5)))
+            Assert.Equal({"Sent", "Sent", "Sync"}, Enumerable.Range(1, 3).Select(Function(n) ProgramRun.Field(run.Record("company/Ainvtop.iv4", 512, n), 500, 5)))
             Dim slots = Enumerable.Range(1, 3).Select(Function(n) run.Record("card/PDA/0INVTOP.IV1", 203, n)).ToArray()
-            Assert.Equal({"A1", "A2", "00"}, slots.Select(Function(s) Field(s, 198, 1) & Field(s, 199, 4)))
-            Assert.Equal({"0", "0", "0"}, slots.Select(Function(s) Field(s, 197, 1)))
-            Assert.Equal("", Field(slots(2), 6, 5))
-            Assert.Equal("1", Field(run.Record("card/PDA/0INVBOT.IV1", 2644, 2), 181, 4))
-            Assert.Equal("BOLT", Field(run.Record("card/PDA/0INVBOT2.IV1", 7140, 1), 14, 15))
+            Assert.Equal({"A1", "A2", "00"}, slots.Select(Function(s) ProgramRun.Field(s, 198, 1) & ProgramRun.Field(s, 199, 4)))
+            Assert.Equal({"0", "0", "0"}, slots.Select(Function(s) ProgramRun.Field(s, 197, 1)))
+            Assert.Equal("", ProgramRun.Field(slots(2), 6, 5))
+            Assert.Equal("1", ProgramRun.Field(run.Record("card/PDA/0INVBOT.IV1", 2644, 2), 181, 4))
+            Assert.Equal("BOLT", ProgramRun.Field(run.Record("card/PDA/0INVBOT2.IV1", 7140, 1), 14, 15))
             For Each sent In {"STOCK.pbf", "STOCK.pb2", "lhead1.fil", "posnot.wav"}
                 Assert.True(File.Exists(run.Item("card/PDA/" & sent)), sent)
             Next
@@ -72,7 +68,6 @@ Public Class SyncTests
             form.syncBut.PerformClick()
             Assert.Equal("No User has been Selected", run.Texts.Last())
 
-            File.WriteAllText(run.Item("company/Sync2.fil"), New String(" "c, 2 * 704))
             form = Sync(run, 2)
             Assert.StartsWith("Settings must all be set up right", run.Texts.Last())
             Assert.True(form.setupPanel.Visible)
@@ -95,7 +90,7 @@ Public Class SyncTests
             Sync(run, 1)
             Assert.Contains("The Payment on invoice A4 was not made as Invoice was alread paid", run.Texts)
             Dim ledger = File.ReadAllText(run.Item("company/" & Format(Now, "MM-yyyy") & ".LG6"))
-            Assert.Equal({"A5", "A6"}, Enumerable.Range(0, ledger.Length \ 272).Select(Function(n) Field(ledger, n * 272 + 77, 12)))
+            Assert.Equal({"A5", "A6"}, Enumerable.Range(0, ledger.Length \ 272).Select(Function(n) ProgramRun.Field(ledger, n * 272 + 77, 12)))
         End Using
     End Sub
 
@@ -108,7 +103,7 @@ Public Class SyncTests
             Sync(run, 1)
             Assert.Contains(run.Texts, Function(t) t.Contains("And Invoice book A is Full!"))
             Assert.Contains(run.Texts, Function(t) t.StartsWith("Current Book is A"))
-            Assert.Equal({"Green Gardens", "Smith Plumbing"}, Enumerable.Range(1, 2).Select(Function(n) Field(run.Record("company/Binvtop.iv4", 512, n), 26, 40)))
+            Assert.Equal({"Green Gardens", "Smith Plumbing"}, Enumerable.Range(1, 2).Select(Function(n) ProgramRun.Field(run.Record("company/Binvtop.iv4", 512, n), 26, 40)))
         End Using
     End Sub
 End Class
