@@ -13,8 +13,6 @@ Friend NotInheritable Class ProgramRun
 
     Public ReadOnly Folder As String
     Public ReadOnly Texts As New List(Of String)
-    ''' <summary>The answer to boxes with Yes and No.</summary>
-    Public Reply As DialogResult = DialogResult.Yes
     ''' <summary>What is typed into an input box.</summary>
     Public InputAnswer As String = ""
     ''' <summary>The file picked in a file dialog.</summary>
@@ -95,7 +93,7 @@ Friend NotInheritable Class ProgramRun
                 Texts.Add(CStr(Hidden(box, "msgbox_text")))
                 Select Case CType(Hidden(box, "msgbox_buttons"), MessageBoxButtons)
                     Case MessageBoxButtons.YesNo, MessageBoxButtons.YesNoCancel
-                        box.DialogResult = Reply
+                        box.DialogResult = DialogResult.Yes
                     Case MessageBoxButtons.RetryCancel
                         box.DialogResult = DialogResult.Cancel
                     Case Else
@@ -116,5 +114,7 @@ Friend NotInheritable Class ProgramRun
     Public Sub Dispose() Implements IDisposable.Dispose
         Answerer.Stop()
         Close()
+        Directory.SetCurrentDirectory(Path.GetTempPath())
+        Directory.Delete(Folder, True)
     End Sub
 End Class
