@@ -17,6 +17,7 @@ Friend NotInheritable Class ProgramRun
     Public InputAnswer As String = ""
     ''' <summary>The file picked in a file dialog.</summary>
     Public PickFile As String = ""
+    Private shownFolder As String = ""
     Private WithEvents Answerer As New Timer With {.Interval = 20}
 
     Public Sub New()
@@ -81,12 +82,20 @@ Friend NotInheritable Class ProgramRun
     End Function
 
     Private Sub Answer(sender As Object, e As EventArgs) Handles Answerer.Tick
-        For Each box As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-            If Not box.Visible Then Continue For
+        Dim boxes As Form() = Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible).ToArray()
+        ' A file dialog is answered only when no message box of its own waits over it.
+        Dim waiting As Boolean = boxes.Any(Function(f) f.GetType().Name = "MessageBoxForm")
+        For Each box As Form In boxes
             If box.GetType().Name = "DialogForm" Then
+                If waiting Then Continue For
                 Dim parts = Descendants(box)
-                parts.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = PickFile
-                parts.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                Dim name As ComboBox = parts.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
+                ' The dialog is first taken to the file's folder, then the file is opened; each
+                ' Open is clicked after this tick returns, so a box that it raises is answered.
+                Dim folder As String = Path.GetDirectoryName(PickFile)
+                name.Text = If(shownFolder = folder, PickFile, folder)
+                shownFolder = If(shownFolder = folder, "", folder)
+                box.BeginInvoke(New MethodInvoker(AddressOf parts.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick))
             ElseIf box.DialogResult <> DialogResult.None Then
                 Continue For
             ElseIf box.GetType().Name = "MessageBoxForm" Then
