@@ -1723,6 +1723,7 @@ Module invModule
         clientScreenRectangle_v_r.Width -= 1
         ' Draw a border in the user control.
         e.Graphics.DrawRectangle(PAPolygonColor, clientScreenRectangle_v_r)
+        PAPolygonColor.Dispose()
     End Sub
     Public Sub DialComPort(ByVal Portnum As String, ByVal BaudRate As String, ByVal number As String)
         On Error GoTo L0
@@ -1754,9 +1755,10 @@ Module invModule
         ' lasts as long as the box stays open.
         MsgBox("Dialing " & number & " Please Pick Up Hand set and click Ok" & Chr(13) & "OR Press OK to Hang Up", MsgBoxStyle.Information)
         Port.WriteLine("ATH" & vbCr & vbLf)
-' Errors after the port is created jump here so the port is closed. The early Exit Sub paths
-' return before any port exists.
+' Errors after the port is created jump here so the port is closed, and the user is told the dial
+' failed. The early Exit Sub paths return before any port exists.
 L0:
+        If Err.Number <> 0 Then MsgBox("Dialing " & number & " could not be done" & Chr(13) & Err.Description, vbCritical)
         Port.Close()
     End Sub
     Public Sub loadhelp(ByVal helpfile As String)

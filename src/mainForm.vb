@@ -301,7 +301,7 @@ Public Class mainForm
         If Trim(path1) <> "" Then
             ' Only the bare file name is kept; ".pbf" and ".pb2" are added back at sync time.
             path1 = path1.Substring(path1.LastIndexOf(Path.DirectorySeparatorChar) + 1)
-            path1 = path1.Substring(0, path1.LastIndexOf("."))
+            If path1.LastIndexOf(".") > -1 Then path1 = path1.Substring(0, path1.LastIndexOf("."))
             stockBox.Text = Trim(path1)
             ChDir(curentdir)
             Return
@@ -398,8 +398,8 @@ Public Class mainForm
 
         MsgBox("If using 'Windows Sync' Please re-sync PDA now before you press 'OK' " & Chr(13) & "If use 'Memory Card' Please plug your card into the computer now", MsgBoxStyle.Exclamation + MsgBoxStyle.SystemModal, "Warning")
 
-        ' From here any failed step is skipped silently. The PDA-Data.dat check below is the only
-        ' early stop.
+        ' From here a failed step is skipped, except that a returned invoice that could not be
+        ' saved stays on the PDA. The PDA-Data.dat check below is the only early stop.
         On Error Resume Next
         pdafil = New FileInfo(Trim(Syncfile0.Syncpath0) & "PDA-Data.dat")
         If pdafil.Exists = False Then
@@ -441,7 +441,14 @@ Public Class mainForm
         ' cleared. The second-page slot is taken from pdaINVBOT0.page20 before pdaBotClear runs.
         ' taglist and tagListTop are as left by the findInvToSync call above.
         For I = 1 To tagListTop
+            saveFailed = 0
+            Err.Clear()
             savetoInvoicing(taglist(I))
+            ' A record not wholly saved keeps its PDA slots, still marked, for the next sync.
+            If saveFailed = 1 Or Err.Number <> 0 Then
+                MsgBox("PDA Invoice for " & Trim(pdaTOPREC0.name0) & " could not be saved to Invoicing and was left on the PDA" & Chr(13) & "Please redo Sync when errors are fixed", MsgBoxStyle.Critical, "Sync")
+                Continue For
+            End If
             pdaInvBot2Clear()
             If Val(pdaINVBOT0.page20) > 0 Then saveNoPath(Trim(Syncfile0.Syncpath0) & "0INVBOT2.IV1", 0, Val(pdaINVBOT0.page20), 5, 7140)
             pdaTopClear()
@@ -653,7 +660,7 @@ Public Class mainForm
         pdaTOPREC0.order0 = IvTopRec0.order0
 
         pdaTOPREC0.md0 = IvTopRec0.md0
-        pdaTOPREC0.job0 = "   "
+        pdaTOPREC0.job0 = IvTopRec0.job0
         pdaTOPREC0.code0 = IvTopRec0.code0
         pdaTOPREC0.spare10 = IvTopRec0.spare10
         pdaTOPREC0.SUBACT0 = IvTopRec0.LinkedActnum0

@@ -13,6 +13,9 @@ Module rwmod
     Public SortIndex As Integer
     <VBFixedString(5)> Public reci0 As String
     Private TNetPath As String
+    ' Set to 1 by saveone when a record could not be saved; the sync clears it for each returned
+    ' invoice.
+    Public saveFailed As Integer
 
     ''' <summary>
     ''' Sorts arr between start and last inclusive by the text of each element, so start 1 and last
@@ -307,7 +310,7 @@ loaderror:
 
     ''' <summary>
     ''' Writes the global chosen by typ to record rcnum of NetPath+openname. endi is the record
-    ''' count before the write.
+    ''' count before the write. A record that could not be saved sets saveFailed to 1.
     ''' </summary>
     Public Sub saveone(ByVal openname As String, ByRef endi As Integer, ByRef rcnum As Integer, ByVal typ As Integer, ByVal ln As Integer)
         Dim counter As Integer
@@ -402,6 +405,7 @@ saveerror:
         End If
         FileClose(1)
         endi = 0
+        saveFailed = 1
         MsgBox(openname & " Record could not be saved (saveone) " & Str(Err.Number) & " - " & Err.Description & " saveone")
     End Sub
 
@@ -1324,6 +1328,7 @@ loaderror:
                     Savenewcust("ANamedata.bw1", savedEndi, custrecnum, custln)
                     If savedEndi = 0 Then
                         MsgBox("file full 20000 records")
+                        BizzFile.Close()
                         Exit Sub
                     End If
                     custendi = savedEndi
@@ -1381,7 +1386,7 @@ loaderror:
     Public Sub pdasavecust(ByVal openname As String, ByRef endi As Integer, ByVal ln As Integer)
         Dim recContents As String, lenindex As Integer, counter As Integer
         On Error Resume Next
-        Kill(NetPath + openname)
+        Kill(openname)
         On Error GoTo loaderror
         endi = 1
         Dim BizzFile As New IO.FileStream(openname, IO.FileMode.OpenOrCreate, IO.FileAccess.Write, IO.FileShare.Read, ln)

@@ -12,6 +12,9 @@ Public Class SyncTests
     <Fact>
     Public Sub DoSyncBringsCardWorkBackAndSendsMarkedInvoicesOut()
         Using run As New ProgramRun()
+            ' A1 has a job number; the card's customer file is two records longer than the list.
+            run.Patch("company/Ainvtop.iv4", 512, 1, 371, "J1234")
+            File.AppendAllText(run.Item("card/PDA/Actnam.ab1"), New String(" "c, 2 * 416))
             Sync(run, 1)
             Assert.Contains(run.Texts, Function(t) t.Contains("THE ABOVE CONTACT HAS CHANGED"))
             Assert.Contains(run.Texts, Function(t) t.StartsWith("Sorry Paid Invoices can not be up-loaded to the PDA."))
@@ -27,6 +30,7 @@ Public Class SyncTests
             Assert.Equal("Green Gardens", ProgramRun.Field(green, 6, 40))
             Assert.Equal("A5", ProgramRun.Field(green, 260, 6))
             Assert.Equal("Green Gardens", ProgramRun.Field(run.Record("card/PDA/Actnam.ab1", 416, 5), 6, 40))
+            Assert.Equal(5 * 416, New FileInfo(run.Item("card/PDA/Actnam.ab1")).Length)
 
             ' The handheld's paid invoice is A5, for customer 5, with its line.
             Dim a5 = run.Record("company/Ainvtop.iv4", 512, 5)
@@ -52,12 +56,18 @@ Public Class SyncTests
             Dim slots = Enumerable.Range(1, 3).Select(Function(n) run.Record("card/PDA/0INVTOP.IV1", 203, n)).ToArray()
             Assert.Equal({"A1", "A2", "00"}, slots.Select(Function(s) ProgramRun.Field(s, 198, 1) & ProgramRun.Field(s, 199, 4)))
             Assert.Equal({"0", "0", "0"}, slots.Select(Function(s) ProgramRun.Field(s, 197, 1)))
+            Assert.Equal("J1234", ProgramRun.Field(slots(0), 115, 16))
             Assert.Equal("", ProgramRun.Field(slots(2), 6, 5))
             Assert.Equal("1", ProgramRun.Field(run.Record("card/PDA/0INVBOT.IV1", 2644, 2), 181, 4))
             Assert.Equal("BOLT", ProgramRun.Field(run.Record("card/PDA/0INVBOT2.IV1", 7140, 1), 14, 15))
             For Each sent In {"STOCK.pbf", "STOCK.pb2", "lhead1.fil", "posnot.wav"}
                 Assert.True(File.Exists(run.Item("card/PDA/" & sent)), sent)
             Next
+
+            ' A1 comes back from the card with its job number.
+            run.Patch("card/PDA/0INVTOP.IV1", 203, 1, 197, "1")
+            Sync(run, 1)
+            Assert.Equal("J1234", ProgramRun.Field(run.Record("company/Ainvtop.iv4", 512, 1), 371, 16))
         End Using
     End Sub
 
@@ -79,6 +89,20 @@ Public Class SyncTests
             Assert.Equal("PDA Data was not found on the selected path!", run.Texts.Last())
             Assert.Equal(book, File.ReadAllText(run.Item("company/Ainvtop.iv4")))
             Assert.False(File.Exists(run.Item("card/PDA/lhead1.fil")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DoSyncKeepsCardInvoicesThatCouldNotBeSaved()
+        Using run As New ProgramRun()
+            ' The invoice lines file stands on a share that cannot be reached.
+            File.Delete(run.Item("company/Ainvbot.iv4"))
+            Process.Start("ln", "-s /nonexistent/share/Ainvbot.iv4 " & run.Item("company/Ainvbot.iv4")).WaitForExit()
+            Sync(run, 1)
+            Assert.Equal(3, run.Texts.Where(Function(t) t.EndsWith(" could not be saved to Invoicing and was left on the PDA" & Chr(13) & "Please redo Sync when errors are fixed")).Count())
+            Dim slots = Enumerable.Range(1, 3).Select(Function(n) run.Record("card/PDA/0INVTOP.IV1", 203, n)).ToArray()
+            Assert.Equal({"Green Gardens", "Jones Dairy", "Smith Plumbing"}, slots.Select(Function(s) ProgramRun.Field(s, 11, 40)))
+            Assert.Equal({"1", "1", "1"}, slots.Select(Function(s) ProgramRun.Field(s, 197, 1)))
         End Using
     End Sub
 
