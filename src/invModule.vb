@@ -1271,8 +1271,6 @@ Module invModule
 
     End Sub
     Public Sub StringToIvBot(ByVal tempstr As String)
-        Dim list0 As String
-        Dim Act0 As String
 
         pdaINVBOT0.first0 = Mid$(tempstr, 1, 15)
         pdaINVBOT0.contact0 = Mid$(tempstr, 16, 30)
@@ -1293,9 +1291,6 @@ Module invModule
         Dim hstart As Integer = 185
         ReDim pdaINVBOT0.page1List0(19)
         For I = 0 To 19
-            list0 = Mid$(tempstr, hstart, 8)
-            Act0 = Mid$(tempstr, hstart + 13, 15)
-
             pdaINVBOT0.page1List0(I).ipartfile0 = Mid$(tempstr, hstart, 8)
             pdaINVBOT0.page1List0(I).irecord0 = Mid$(tempstr, hstart + 8, 5)
             pdaINVBOT0.page1List0(I).ipart0 = Mid$(tempstr, hstart + 13, 15)

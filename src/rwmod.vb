@@ -64,7 +64,7 @@ loaderror:
     ''' record count before the write.
     ''' </summary>
     Public Sub saveNoPath(ByVal openname As String, ByRef endi As Integer, ByRef rcnum As Integer, ByVal typ As Integer, ByVal ln As Integer)
-        Dim counter As Integer, temp As Integer
+        Dim counter As Integer
         On Error GoTo saveerror
 
         FileOpen(1, openname, OpenMode.Random, OpenAccess.Default, OpenShare.LockReadWrite, ln)
@@ -104,9 +104,7 @@ saveerror:
 
     ' Loads one array from the array rcnum.
     Public Sub loadNoPath(ByVal openname As String, ByRef endi As Integer, ByRef rcnum As Integer, ByVal typ As Integer, ByVal ln As Integer)
-        Dim currec0 As Utilfil
         Dim counter As Integer
-        Dim temp As String = ""
         On Error GoTo loaderror
         FileOpen(1, openname, OpenMode.Random, OpenAccess.Default, OpenShare.LockReadWrite, ln)
         endi = Val(Format(LOF(1) / ln, "0"))
@@ -150,7 +148,7 @@ loaderror:
     ''' </summary>
     Public Sub pdaLoadOne(ByVal openname As String, ByRef endi As Integer, ByVal rcnum As Integer, ByVal type As Integer, ByVal ln As Integer)
         Dim counter As Integer
-        Dim lenindex As Integer, readChar As String
+        Dim readChar As String
         On Error GoTo loadError
         endi = 1
         Dim FileToRead As New IO.FileInfo(openname)
@@ -163,7 +161,6 @@ loaderror:
         Dim BizzReader As New IO.StreamReader(BizzFile)
         ' chars has ln+1 elements, so the string passed on ends with one extra Chr(0).
         Dim chars(ln) As Char
-        lenindex = 0
         ' Record n starts at byte ln*(n-1), so record 3 of 203-byte records starts at 406. Seek
         ' counts bytes while ReadBlock counts decoded characters, so the two agree only while
         ' records hold single-byte text.
@@ -194,19 +191,6 @@ loadError:
 
     ' Loads one array from the array rcnum.
     Public Sub loadone(ByVal openname As String, ByRef endi As Integer, ByRef rcnum As Integer, ByVal typ As Integer, ByVal ln As Integer)
-        Dim currec0 As Partrec
-        Dim currec1 As CUSTREC
-        Dim currec2 As syncfil
-        Dim currec3 As User
-        Dim currec4 As head
-        Dim currec5 As AllSetup
-        Dim currec6 As CompSetup
-        Dim currec7 As cust
-        Dim currec8 As memo
-        Dim currec9 As notes
-        Dim currec10 As cbank
-        Dim currec11 As InvTop
-        Dim currec12 As pinSetup
         Dim counter As Integer
         On Error GoTo loaderror
         If Not File.Exists(NetPath + openname) Then
@@ -532,7 +516,7 @@ OpenSalesError:
     ''' invoice's customer ends up in custrec0.
     ''' </summary>
     Public Sub loadInvoice(ByVal Prefix As String, ByVal rcnum As Integer)
-        Dim result As Integer, tred As Integer, temp As Integer
+        Dim result As Integer, tred As Integer
         ' Both pages are cleared first, so a failed load leaves blank lines rather than a previous
         ' invoice.
         For I = 0 To 19
@@ -624,7 +608,7 @@ OpenSalesError:
     ''' </summary>
     Public Sub FindEmptyLedRec(ByVal openname As String, ByRef endi As Integer, ByRef rcnum As Integer, ByVal ln As Integer)
         Dim counter As Integer
-        Dim lenindex As Integer, readChar As String
+        Dim lenindex As Integer
 
         On Error GoTo loadError
         endi = 1
@@ -679,7 +663,7 @@ loadError:
     ''' records) is rewritten. endi is 0 when the file is missing or empty.
     ''' </summary>
     Public Sub checkActNumInv(ByVal openname As String, ByRef endi As Integer, ByVal act As Integer, ByVal oldact As Integer, ByVal ln As Integer)
-        Dim recContents As String, lenindex As Integer, counter As Integer, cnt As Integer
+        Dim lenindex As Integer, counter As Integer, cnt As Integer
 
         On Error GoTo loadError
         If Not File.Exists(openname) Then
@@ -742,7 +726,7 @@ loadError:
     ' loads the file "openname" and places all the lines that have a tick in the sold field
     Public Sub findInvToSync(ByVal openname As String, ByRef endi As Integer, ByVal typ As Integer, ByVal ln As Integer)
         ' loads the file "openname" and places all the lines that have a tick in the sold field
-        Dim recContents As String, lenindex As Integer, counter As Integer
+        Dim lenindex As Integer, counter As Integer
         On Error GoTo loadError
         If Not File.Exists(openname) Then
             endi = 0
@@ -815,7 +799,7 @@ loadError:
     ''' already holds InvPerBook0 invoices. endi is ByVal, so the count is not returned.
     ''' </summary>
     Public Sub FindEmptyInvoice(ByVal openname As String, ByVal endi As Integer, ByRef rcnum As Integer, ByVal ln As Integer)
-        Dim result As Integer, cnt As Integer
+        Dim cnt As Integer
         Dim itopfile As InvTop
 
         On Error GoTo loaderror
@@ -992,9 +976,7 @@ loaderror:
 
     ' Loads the file listed in openname into the category, user, deposit or bank array.
     Public Sub LOADFile(ByVal openname As String, ByRef endi As Integer, ByVal typ As Integer, ByVal ln As Integer)
-        Dim currec0 As Utilfil, currec1 As catarray, currec2 As SAVESTRUCT, currec3 As User
-        Dim currec6 As depositnumfile, currec7 As syncfil, currec8 As bank
-        Dim plen As Integer, counter As Integer
+        Dim counter As Integer
         On Error GoTo loaderror
         endi = 1
         FileOpen(1, NetPath & openname, OpenMode.Random, OpenAccess.ReadWrite, OpenShare.LockReadWrite, ln)
@@ -1088,7 +1070,7 @@ loaderror:
     ''' 20000 records nothing is written and endi is 0.
     ''' </summary>
     Public Sub Savenewcust(ByVal openname As String, ByRef endi As Integer, ByRef rcnum As Integer, ByVal ln As Integer)
-        Dim counter As Integer, J As Integer, check As cust
+        Dim counter As Integer
         On Error GoTo saveerror
 
         FileOpen(1, NetPath + openname, OpenMode.Random, OpenAccess.Default, OpenShare.LockReadWrite, ln)
@@ -1384,7 +1366,7 @@ loaderror:
     ''' outside ASCII takes more than one byte and shifts every later record.
     ''' </summary>
     Public Sub pdasavecust(ByVal openname As String, ByRef endi As Integer, ByVal ln As Integer)
-        Dim recContents As String, lenindex As Integer, counter As Integer
+        Dim lenindex As Integer, counter As Integer
         On Error Resume Next
         Kill(openname)
         On Error GoTo loaderror
@@ -1424,7 +1406,7 @@ loaderror:
     ''' leaves both files as they are.
     ''' </summary>
     Public Sub pdasaveparts(ByVal pathto As String, ByVal openname As String, ByVal openname2 As String, ByRef endi As Integer, ByVal ln As Integer, ByVal ln2 As Integer)
-        Dim recContents As String, lenindex As Integer, counter As Integer
+        Dim lenindex As Integer, counter As Integer
 
         If endi = 0 Then Exit Sub
         On Error Resume Next
