@@ -55,12 +55,12 @@ Public Class mainForm
             tagCompany = 1
         End If
         Me.Text = NetPath
-        loadone("AllSetup.fil", 0, 1, 6, 1024)
+        loadone("AllSetup.fil", 0, 1, 6, SUln)
         ' Fixed-width fields read from a fresh file can start with a null character, so that
         ' counts as empty too.
         If Trim(Utilfile0.serialNum0) = "" Or Mid(Utilfile0.serialNum0, 1, 1) = Chr(0) Then
             Utilfile0.serialNum0 = "Trial"
-            saveone("AllSetup.fil", 0, 1, 6, 1024)
+            saveone("AllSetup.fil", 0, 1, 6, SUln)
         End If
         LOADHEAD()
 
@@ -127,7 +127,7 @@ Public Class mainForm
             MsgBox("Setup Data Not found Please Redo Setups " & Asc(UCase(CompSetup0.ivprefix0)), MsgBoxStyle.SystemModal + MsgBoxStyle.Critical + MsgBoxStyle.Question)
         End If
         saveone("InvSetup" & computer & ".fil", 0, 1, 7, compsetupln)
-        loadone("AllSetup.fil", 0, 1, 6, 1024)
+        loadone("AllSetup.fil", 0, 1, 6, SUln)
         ' Under 100 per book counts as unset and becomes 1000.
         If Val(AllSetup0.InvPerBook0) < 100 Then AllSetup0.InvPerBook0 = "1000"
         If Trim(AllSetup0.InvjobName0) = "" Or Asc(AllSetup0.InvjobName0) = 0 Then
@@ -142,7 +142,7 @@ Public Class mainForm
         If Trim(AllSetup0.InvSpareName0) = "" Or Asc(AllSetup0.InvSpareName0) = 0 Then
             AllSetup0.InvSpareName0 = "Spare Field"
         End If
-        saveone("AllSetup.fil", 0, 1, 6, 1024)
+        saveone("AllSetup.fil", 0, 1, 6, SUln)
     End Sub
     Private Sub dfUserBut_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dfUserBut.Click
         H = userCombo.SelectedIndex
@@ -422,16 +422,16 @@ Public Class mainForm
         ProgressBar.Value = 4
         ProgressBar.Refresh()
         Application.DoEvents()
-        pdaLoadcust(Trim(Syncfile0.Syncpath0) & "Actnam.ab1", 0, 416)
+        pdaLoadcust(Trim(Syncfile0.Syncpath0) & "Actnam.ab1", 0, pdacustln)
         ProgressBar.Value = 10
         ProgressBar.Refresh()
         Application.DoEvents()
-        pdasavecust(Trim(Syncfile0.Syncpath0) & "Actnam.ab1", 0, 416)
+        pdasavecust(Trim(Syncfile0.Syncpath0) & "Actnam.ab1", 0, pdacustln)
         ProgressBar.Value = 25
         ProgressBar.Refresh()
         Application.DoEvents()
 
-        findInvToSync(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", 0, 1, 203)
+        findInvToSync(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", 0, 1, pdatopln)
 
         ProgressBar.Value = 30
         ProgressBar.Refresh()
@@ -450,11 +450,11 @@ Public Class mainForm
                 Continue For
             End If
             pdaInvBot2Clear()
-            If Val(pdaINVBOT0.page20) > 0 Then saveNoPath(Trim(Syncfile0.Syncpath0) & "0INVBOT2.IV1", 0, Val(pdaINVBOT0.page20), 5, 7140)
+            If Val(pdaINVBOT0.page20) > 0 Then saveNoPath(Trim(Syncfile0.Syncpath0) & "0INVBOT2.IV1", 0, Val(pdaINVBOT0.page20), 5, pdabot2ln)
             pdaTopClear()
-            saveNoPath(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", 0, taglist(I), 3, 203)
+            saveNoPath(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", 0, taglist(I), 3, pdatopln)
             pdaBotClear()
-            saveNoPath(Trim(Syncfile0.Syncpath0) & "0INVBOT.IV1", 0, taglist(I), 4, 2644)
+            saveNoPath(Trim(Syncfile0.Syncpath0) & "0INVBOT.IV1", 0, taglist(I), 4, pdabotln)
 
             ' Advances 2 per invoice but stops at 50, whatever the count.
             If ProgressBar.Value < 50 Then
@@ -478,7 +478,7 @@ Public Class mainForm
             ' supplies the PDA slot in CNT.
             IvTopRec0.pda0 = "Sent"
             saveone(Pre & "invtop.iv4", 0, taglist(I), 20, IvTopLn)
-            GetSaveLoc(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", CNT, 1, 203)
+            GetSaveLoc(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", CNT, 1, pdatopln)
 
             pdaTopClear()
             pdaBotClear()
@@ -494,12 +494,12 @@ Public Class mainForm
         ProgressBar.Refresh()
         Application.DoEvents()
 
-        LOADpartFile(Trim(Syncfile0.StockFile0) & ".pbf", partarayENDI, 416)
+        LOADpartFile(Trim(Syncfile0.StockFile0) & ".pbf", partarayENDI, partln)
 
         ProgressBar.Value = 80
         ProgressBar.Refresh()
         Application.DoEvents()
-        pdasaveparts(Trim(Syncfile0.Syncpath0), Trim(Syncfile0.StockFile0) & ".pbf", Trim(Syncfile0.StockFile0) & ".pb2", partarayENDI, 100, 102)
+        pdasaveparts(Trim(Syncfile0.Syncpath0), Trim(Syncfile0.StockFile0) & ".pbf", Trim(Syncfile0.StockFile0) & ".pb2", partarayENDI, part1ln, part2ln)
 
         ProgressBar.Value = 90
         ProgressBar.Refresh()

@@ -463,8 +463,8 @@ saveerror:
         ' The sales record is already written and closed before the part file is opened. An error
         ' from here on leaves the sales totals changed and the stock not.
         SalesToFile = Trim(invLinedata0.FileName0) & ".pbf"
-        ' The part file record length is fixed at 416 here.
-        FileOpen(1, NetPath & SalesToFile, OpenMode.Random, OpenAccess.Default, OpenShare.LockReadWrite, 416)
+        ' The part file record length is fixed at partln here.
+        FileOpen(1, NetPath & SalesToFile, OpenMode.Random, OpenAccess.Default, OpenShare.LockReadWrite, partln)
         FileGet(1, currec0, Val(invLinedata0.recordNum0))
         If AddTo = 0 Then
             ' Only statuses P, N, J, L and H move stock; B moves the back-order count instead.
@@ -697,9 +697,9 @@ loadError:
         BizzFile.Close()
         For lenindex = 1 To cnt
             ' Sets the new account number on the invoices that need to be synced to the Pda.
-            loadNoPath(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", 0, Due(lenindex), 3, 203)
+            loadNoPath(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", 0, Due(lenindex), 3, pdatopln)
             pdaTOPREC0.act0 = act.ToString
-            saveNoPath(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", 0, Due(lenindex), 3, 203)
+            saveNoPath(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", 0, Due(lenindex), 3, pdatopln)
         Next
         Exit Sub
 loadError:
@@ -1324,7 +1324,7 @@ loaderror:
                     ' When the customer lands at a different number than on the PDA, the PDA's
                     ' invoices are moved to the new number.
                     If custrecnum <> lenindex Then
-                        checkActNumInv(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", 0, custrecnum, lenindex, 203)
+                        checkActNumInv(Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1", 0, custrecnum, lenindex, pdatopln)
                     End If
                 End If
             End If
@@ -1510,19 +1510,19 @@ pathError:
     Public Sub pdaloadInvoice(ByVal recnum As Integer)
         Dim name As String = Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1"
         Dim result As Integer = 0
-        pdaLoadOne(name, result, recnum, 3, 203)
+        pdaLoadOne(name, result, recnum, 3, pdatopln)
         ' jobnum is the last three characters of job0 and jobpre the one before them. "A1234"
         ' gives "234" and "1".
         jobnum = Right(Trim(pdaTOPREC0.job0), 3)
         jobpre = Mid(Right(Trim(pdaTOPREC0.job0), 4), 1, 1)
         name = Trim(Syncfile0.Syncpath0) & "0INVBOT.IV1"
         result = 0
-        pdaLoadOne(name, result, recnum, 4, 2644)
+        pdaLoadOne(name, result, recnum, 4, pdabotln)
 
         If Val(pdaINVBOT0.page20) > 0 Then
             name = Trim(Syncfile0.Syncpath0) & "0INVBOT2.IV1"
             result = 0
-            pdaLoadOne(name, result, Val(pdaINVBOT0.page20), 5, 7140)
+            pdaLoadOne(name, result, Val(pdaINVBOT0.page20), 5, pdabot2ln)
         Else
             pdaInvBot2Clear()
         End If
@@ -1547,21 +1547,21 @@ pathError:
             pdainvbot20.page2List0(0).ipartfile0 = "########"
             name = Trim(Syncfile0.Syncpath0) & "0INVBOT2.IV1"
             temp = 0
-            saveNoPath(name, temp, result, 5, 7140)
+            saveNoPath(name, temp, result, 5, pdabot2ln)
             pdaINVBOT0.page20 = "0"
         Else
             If Val(pdaINVBOT0.pagelen0) > 20 And Val(pdaINVBOT0.page20) = 0 Then
-                GetSaveLoc(Trim(Syncfile0.Syncpath0) & "0INVBOT2.IV1", result, 2, 7140)
+                GetSaveLoc(Trim(Syncfile0.Syncpath0) & "0INVBOT2.IV1", result, 2, pdabot2ln)
                 pdaINVBOT0.page20 = Trim(Str(result))
                 name = Trim(Syncfile0.Syncpath0) & "0INVBOT2.IV1"
                 temp = 0
-                saveNoPath(name, temp, result, 5, 7140)
+                saveNoPath(name, temp, result, 5, pdabot2ln)
             Else
                 If Val(pdaINVBOT0.pagelen0) > 20 And Val(pdaINVBOT0.page20) > 0 Then
                     result = Val(pdaINVBOT0.page20)
                     name = Trim(Syncfile0.Syncpath0) & "0INVBOT2.IV1"
                     temp = 0
-                    saveNoPath(name, temp, result, 5, 7140)
+                    saveNoPath(name, temp, result, 5, pdabot2ln)
                 End If
             End If
         End If
@@ -1570,10 +1570,10 @@ pathError:
         If pdaTOPREC0.name0 Is Nothing Or pdaTOPREC0.name0 = "" Then MsgBox("no name!")
         name = Trim(Syncfile0.Syncpath0) & "0INVTOP.IV1"
         temp = 0
-        saveNoPath(name, temp, recnum, 3, 203)
+        saveNoPath(name, temp, recnum, 3, pdatopln)
         name = Trim(Syncfile0.Syncpath0) & "0INVBOT.IV1"
         temp = 0
-        saveNoPath(name, temp, recnum, 4, 2644)
+        saveNoPath(name, temp, recnum, 4, pdabotln)
     End Sub
 
     ''' <summary>
