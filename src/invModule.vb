@@ -1402,58 +1402,29 @@ Module invModule
     ''' </summary>
     Public Sub Part1RecToString()
 
-        Dim temp5 As String
-        Dim tempGroup15 As String
-        Dim temp15 As String
-        Dim temp20 As String
-        Dim temp45 As String
-
-        temp5 = partrec0.recordNum0.PadRight(5)
-        tempGroup15 = partrec0.groupNam0.PadRight(15)
-        temp15 = partrec0.partnum0.PadRight(15)
-        temp45 = partrec0.partname0.PadRight(45)
-        temp20 = partrec0.catalogNum0.PadRight(20)
-
-
-        savestruct0.part10 = Mid$(tempGroup15, 1, 15) _
-                & Mid$(temp15, 1, 15) _
-                & Mid$(temp45, 1, 45) _
-                 & Mid$(temp20, 1, 20) _
-                  & Mid$(temp5, 1, 5)
+        savestruct0.part10 = Mid$(partrec0.groupNam0.PadRight(15), 1, 15) _
+                & Mid$(partrec0.partnum0.PadRight(15), 1, 15) _
+                & Mid$(partrec0.partname0.PadRight(45), 1, 45) _
+                 & Mid$(partrec0.catalogNum0.PadRight(20), 1, 20) _
+                  & Mid$(partrec0.recordNum0.PadRight(5), 1, 5)
 
     End Sub
     Public Sub Part2RecToString()
 
-        Dim temp10 As String
-        Dim temp4 As String
-        Dim temp6 As String
-        Dim tempTaxBefore1 As String
-        Dim temp1 As String
-        Dim temp35 As String
-        Dim temp5 As String
-
-        temp10 = partrec0.buy0.PadRight(10)
-        temp4 = partrec0.tax0.PadRight(4)
-        ' Stock0 is 8 wide in Partrec but only 6 in Part2. Only its first 6 characters are sent.
-        temp6 = partrec0.Stock0.PadRight(6)
-        temp5 = partrec0.PartDate0.PadRight(5)
-        tempTaxBefore1 = partrec0.TaxBeforMarkup0.PadRight(1)
-        temp1 = partrec0.Points0.PadRight(1)
-        temp35 = partrec0.partpict0.PadRight(35)
-
         ' 10+4+10+10+10+10+6+5+1+1+35 = 102, matching part2ln. cost0 is not part of this block;
-        ' buy0 goes in the buy price slot.
-        savestruct0.part20 = Mid$(temp10, 1, 10) _
-               & Mid$(temp4, 1, 4) _
+        ' buy0 goes in the buy price slot. Stock0 is 8 wide in Partrec but only 6 in Part2, so only
+        ' its first 6 characters are sent.
+        savestruct0.part20 = Mid$(partrec0.buy0.PadRight(10), 1, 10) _
+               & Mid$(partrec0.tax0.PadRight(4), 1, 4) _
                & Mid$(partrec0.wholeSale0.PadRight(10), 1, 10) _
                & Mid$(partrec0.Bulk0.PadRight(10), 1, 10) _
                & Mid$(partrec0.Trade0.PadRight(10), 1, 10) _
                & Mid$(partrec0.Retail0.PadRight(10), 1, 10) _
-               & Mid$(temp6, 1, 6) _
-               & Mid$(temp5, 1, 5) _
-               & Mid$(tempTaxBefore1, 1, 1) _
-               & Mid$(temp1, 1, 1) _
-               & Mid$(temp35, 1, 35)
+               & Mid$(partrec0.Stock0.PadRight(6), 1, 6) _
+               & Mid$(partrec0.PartDate0.PadRight(5), 1, 5) _
+               & Mid$(partrec0.TaxBeforMarkup0.PadRight(1), 1, 1) _
+               & Mid$(partrec0.Points0.PadRight(1), 1, 1) _
+               & Mid$(partrec0.partpict0.PadRight(35), 1, 35)
 
     End Sub
     Private Function GetFontFromRecordf(ByVal rcnum As Integer) As Font
@@ -1461,7 +1432,7 @@ Module invModule
         ' An empty font name is written back into HEAD0 as Times New Roman, so the default sticks
         ' for later readers.
         If Trim$(HEAD0(rcnum).fontname0).Equals("") Then
-            HEAD0(rcnum).fontname0 = Trim$("Times New Roman")
+            HEAD0(rcnum).fontname0 = "Times New Roman"
         End If
         ' Every font here is 14 point. sizenum0 and colorname0 are not read. Bold, italic and
         ' underline each add their style to the previous font, and only the value "1" switches a
@@ -1695,7 +1666,6 @@ Module invModule
     Public Function BCaseF(ByVal textdata As String) As String
 
         If Trim$(textdata).Length < 2 Then
-            UCase$(textdata & " ")
             Return textdata
         End If
 

@@ -844,7 +844,7 @@ Public Class mainForm
     Sub saveinvToLedger(ByVal filedate0 As String, ByVal cat As String, ByVal bank As String, ByVal amount As String, ByVal type As String)
         '//////// set up Ledger Record ////////////////////////////
         'tot is gross not net
-        Dim ChargeTax As Decimal = GettaxonsubF(Val(amount), CDec(tot), Val(pdaTOPREC0.tottax0))
+        Dim ChargeTax As Decimal = GettaxonsubF(Val(amount), tot, Val(pdaTOPREC0.tottax0))
         ' Kept inside the 101 to 150 range that catCombo lists; anything outside goes to 101.
         If Val(cat) > 150 Or Val(cat) < 101 Then cat = "101"
         LEDrec0.cat0 = Trim(Format(Val(cat), "000"))
@@ -865,13 +865,13 @@ Public Class mainForm
         ' Twelve characters with two decimals: 12.5 becomes "00000012.50".
         LEDrec0.RecTot0 = Trim(Format(Val(amount), "#00000000.00"))
         LEDrec0.RecPer0 = Trim(Format(0, "#00000000.00"))
-        LEDrec0.tax0 = Trim(Format((ChargeTax), "#000000.00"))
+        LEDrec0.tax0 = Trim(Format(ChargeTax, "#000000.00"))
         LEDrec0.remit0 = "  "
         LEDrec0.deposit0 = "  "
         LEDrec0.bkrec0 = "0"
 
         ' Year then month, the same YYYYMM order read from crdate0 elsewhere.
-        LEDrec0.crdate0 = (pdaTOPREC0.iyear0) & (pdaTOPREC0.imonth0)
+        LEDrec0.crdate0 = pdaTOPREC0.iyear0 & pdaTOPREC0.imonth0
         LEDrec0.year0 = Strings.Right(filedate0, 4)
         LEDrec0.bankname0 = " " & Space(24)
         LEDrec0.branchdep0 = " " & Space(27)
