@@ -1680,15 +1680,15 @@ Module invModule
     End Function
     Public Sub panborder(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs _
        , ByVal redn As Integer, ByVal Greenn As Integer, ByVal Bluen As Integer)
-        Dim PAPolygonColor As Pen = New Pen(RGB(redn, Greenn, Bluen))
+        Dim borderPen As Pen = New Pen(RGB(redn, Greenn, Bluen))
         ' sender is late-bound, so it must be a control that exposes DisplayRectangle.
-        Dim clientScreenRectangle_v_r As Rectangle = sender.DisplayRectangle()
+        Dim clientScreenRectangle As Rectangle = sender.DisplayRectangle()
         ' Decrease the height and width by one so there is room for a drawing border.
-        clientScreenRectangle_v_r.Height -= 1
-        clientScreenRectangle_v_r.Width -= 1
+        clientScreenRectangle.Height -= 1
+        clientScreenRectangle.Width -= 1
         ' Draw a border in the user control.
-        e.Graphics.DrawRectangle(PAPolygonColor, clientScreenRectangle_v_r)
-        PAPolygonColor.Dispose()
+        e.Graphics.DrawRectangle(borderPen, clientScreenRectangle)
+        borderPen.Dispose()
     End Sub
     Public Sub DialComPort(ByVal Portnum As String, ByVal BaudRate As String, ByVal number As String)
         On Error GoTo L0

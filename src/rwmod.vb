@@ -10,7 +10,6 @@ Imports System.IO
 ''' with no further prompt. Other errors, or Cancel, show a message and usually set endi to 0.
 ''' </summary>
 Module rwmod
-    Public SortIndex As Integer
     <VBFixedString(5)> Public reci0 As String
     Private TNetPath As String
     ' Set to 1 by saveone when a record could not be saved; the sync clears it for each returned
@@ -19,7 +18,7 @@ Module rwmod
 
     ''' <summary>
     ''' Sorts arr between start and last inclusive by the text of each element, so start 1 and last
-    ''' 10 sorts ten elements. SortIndex is stored in the module before the keys are built.
+    ''' 10 sorts ten elements. The shared SortIndex is set before the keys are built.
     ''' </summary>
     Public Sub ArraySort(ByRef arr As Array, ByVal insortindex As Integer, ByVal start As Integer, ByVal last As Integer)
         SortIndex = insortindex
