@@ -724,7 +724,6 @@ loadError:
 
     ' loads the file "openname" and places all the lines that have a tick in the sold field
     Public Sub findInvToSync(ByVal openname As String, ByRef endi As Integer, ByVal typ As Integer, ByVal ln As Integer)
-        ' loads the file "openname" and places all the lines that have a tick in the sold field
         Dim lenindex As Integer, counter As Integer
         On Error GoTo loadError
         If Not File.Exists(openname) Then
