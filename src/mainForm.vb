@@ -300,7 +300,7 @@ Public Class mainForm
         Dim path1 As String = OpenFileDialog1.FileName
         If Trim(path1) <> "" Then
             ' Only the bare file name is kept; ".pbf" and ".pb2" are added back at sync time.
-            path1 = path1.Substring(path1.LastIndexOf(Path.DirectorySeparatorChar) + 1)
+            path1 = path1.Substring(path1.LastIndexOfAny({"\"c, "/"c}) + 1)
             If path1.LastIndexOf(".") > -1 Then path1 = path1.Substring(0, path1.LastIndexOf("."))
             stockBox.Text = Trim(path1)
             ChDir(curentdir)

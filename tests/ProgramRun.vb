@@ -15,7 +15,7 @@ Friend NotInheritable Class ProgramRun
     Public ReadOnly Texts As New List(Of String)
     ''' <summary>What is typed into an input box.</summary>
     Public InputAnswer As String = ""
-    ''' <summary>The file picked in a file dialog.</summary>
+    ''' <summary>The file picked in a file dialog; a bare name is picked in the folder that the dialog opens in.</summary>
     Public PickFile As String = ""
     Private shownFolder As String = ""
     Private WithEvents Answerer As New Timer With {.Interval = 20}

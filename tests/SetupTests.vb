@@ -36,7 +36,7 @@ Public Class SetupTests
             run.PickFile = run.Item("card/PDA/PDA-Data.dat")
             form.PdaBrowseBut.PerformClick()
             Assert.Equal(run.Item("card/PDA") & "/", form.pathBox.Text)
-            run.PickFile = run.Item("company/STOCK.pbf")
+            run.PickFile = "STOCK.pbf"
             form.StockBrowseBut.PerformClick()
             Assert.Equal("STOCK", form.stockBox.Text)
             form.catCombo.SelectedIndex = 1
