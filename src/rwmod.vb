@@ -194,6 +194,8 @@ loadError:
         On Error GoTo loaderror
         If Not File.Exists(NetPath + openname) Then
             endi = 0
+            ' A user without a Sync file has blank settings, not the last user's.
+            If typ = 3 Then Syncfile0 = Nothing
             Exit Sub
         End If
         FileOpen(1, NetPath + openname, OpenMode.Random, OpenAccess.Default, OpenShare.LockReadWrite, ln)

@@ -78,10 +78,17 @@ Public Class SyncTests
             form.syncBut.PerformClick()
             Assert.Equal("No User has been Selected", run.Texts.Last())
 
-            form = Sync(run, 2)
+            ' 02 has no settings file; picked after 01 it must not take 01's settings.
+            form.userCombo.SelectedIndex = 0
+            form.userCombo.SelectedIndex = 1
+            Assert.Equal("", form.StatLabel.Text)
+            Dim files = Function() Directory.GetFiles(run.Folder, "*", SearchOption.AllDirectories).Select(Function(f) f & File.ReadAllText(f)).ToArray()
+            Dim before = files()
+            form.syncBut.PerformClick()
             Assert.StartsWith("Settings must all be set up right", run.Texts.Last())
             Assert.True(form.setupPanel.Visible)
-            Assert.Equal("2", form.UserNoLabel.Text)
+            Assert.Equal({"2", "", ""}, {form.UserNoLabel.Text, form.pathBox.Text, form.stockBox.Text})
+            Assert.Equal(before, files())
 
             File.Delete(run.Item("card/PDA/PDA-Data.dat"))
             Dim book = File.ReadAllText(run.Item("company/Ainvtop.iv4"))
